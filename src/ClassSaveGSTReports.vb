@@ -127,7 +127,7 @@ Public Class ClassSaveGSTReports
     ''' </summary>
     Private Function UpdateGeneralValues(paraGenStr As String, paraUseFor As String) As String
         'EXISTING STRUCTURE &H|MATERIAL_|PAY_|LABOUR_|EXP_|OTHER_|...&H|TAX_|.....
-        Dim GenUpdatedStr As String = ""
+        Dim GenUpdatedStr As String = Nothing
         Dim PrevStr As String = ""
         If paraUseFor = "PU" Then
             PrevStr = "PURCHASE_"
@@ -145,7 +145,7 @@ Public Class ClassSaveGSTReports
             ' codes.
             DTS = DbLogicDb.ExecuteQuery("SELECT Act_Code FROM Accounts WHERE Act_Type ='" & paraUseFor & "' AND Act_Name LIKE '" & DbLogicDb.Parse.WildCardChar & "GST" & DbLogicDb.Parse.WildCardChar & "'")
             If DTS.Rows.Count > 0 Then
-                If PrevStr.Trim <> "" Then
+                If Not PrevStr.EndsWith("_") Then
                     PrevStr = PrevStr & ","
                 End If
                 PrevStr = PrevStr & Join(DTS.Rows.Cast(Of Object)().Select(Function(DtRow) DtRow("Act_Code")).Distinct().ToArray(), ",")
@@ -179,7 +179,7 @@ Public Class ClassSaveGSTReports
         ' Segments are rejoined in their original order so positions stay aligned with the
         ' structure above.
         For Each Rs In StrArray
-            If GenUpdatedStr.Trim <> "" Then
+            If GenUpdatedStr IsNot Nothing Then
                 GenUpdatedStr = GenUpdatedStr & "|"
             End If
             GenUpdatedStr = GenUpdatedStr & Rs
