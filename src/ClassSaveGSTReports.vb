@@ -18,10 +18,8 @@ Public Class ClassSaveGSTReports
         Dim DtRptConfig As New DataTable()
         Dim DtRptRequiredColumns As New DataTable()
         Dim DtTemp = New DataTable()
-        Dim RtpCatCode As Integer = 0
+        Dim NewRptCode As Integer = 0
         Dim RptCategory As String = ""
-        Dim CmdText As String
-        Dim CmdText2 As String
         Try
             ''add data in Rpt_Cfg
             DtRptConfig = GetMasterTableTable("Rpt_Cfg")
@@ -44,25 +42,23 @@ Public Class ClassSaveGSTReports
                         For Each DCol As DataColumn In DtTemp.Columns
                             Select Case DCol.ColumnName.Trim.ToUpper
                                 ' Rpt_Code is not copied; the new row gets its own code, which is
-                                ' read back into RtpCatCode.
+                                ' read back into NewRptCode.
                                 Case "Rpt_Code".ToUpper
                                     '' nothing to do here
                                 Case "GENERAL"
                                     ' GENERAL is rebuilt with purchase accounts and GENERAL_2 with
                                     ' sales accounts.
-                                    CmdText = UpdateGeneralValues(DRow.Item(DCol.ColumnName), "PU")
-                                    DbLogicDb.SetFieldValue(DCol.ColumnName, CmdText)
+                                    DbLogicDb.SetFieldValue(DCol.ColumnName, UpdateGeneralValues(DRow.Item(DCol.ColumnName), "PU"))
                                 Case "GENERAL_2"
-                                    CmdText2 = UpdateGeneralValues(DRow.Item(DCol.ColumnName), "SL")
-                                    DbLogicDb.SetFieldValue(DCol.ColumnName, CmdText2)
+                                    DbLogicDb.SetFieldValue(DCol.ColumnName, UpdateGeneralValues(DRow.Item(DCol.ColumnName), "SL"))
                                 Case Else
                                     DbLogicDb.SetFieldValue(DCol.ColumnName, DRow.Item(DCol.ColumnName))
                             End Select
                         Next
-                        DbLogicDb.Update(RtpCatCode)
+                        DbLogicDb.Update(NewRptCode)
                         ' Required columns are written only when a code above zero came back for
                         ' the new report.
-                        If RtpCatCode > 0 Then
+                        If NewRptCode > 0 Then
                             If DtRptRequiredColumns IsNot Nothing AndAlso DtRptRequiredColumns.Rows.Count > 0 Then
                                 ' Child rows are matched on the source report's code and then
                                 ' repointed to the new code.
@@ -80,7 +76,7 @@ Public Class ClassSaveGSTReports
                                                     Case Is <> "COLUMN_CODE".ToUpper
                                                         Select Case DCol2.ColumnName.Trim.ToUpper
                                                             Case "Rpt_Code".ToUpper
-                                                                DbLogicDb.SetFieldValue(DCol2.ColumnName, RtpCatCode)
+                                                                DbLogicDb.SetFieldValue(DCol2.ColumnName, NewRptCode)
                                                             Case "Rpt_Columns_Code".ToUpper
                                                                 Dim RptColumnsCode As Double = 0D
                                                                 ' The column code is looked up by category and
