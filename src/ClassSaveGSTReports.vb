@@ -130,12 +130,12 @@ Public Class ClassSaveGSTReports
         Else
             PrevStr = "SALE_"
         End If
-        Dim StrArray() As String = paraGenStr.Split(CChar("|"))
+        Dim StrArray() As String = paraGenStr.Split("|"c)
         ' The old account list after the prefix is discarded, not merged.
         If StrArray(0).StartsWith(PrevStr) Then
             Dim DTS As DataTable = DbLogicDb.ExecuteQuery("SELECT Act_Code FROM Accounts WHERE Act_GST_Type > 0 ")
             If DTS.Rows.Count > 0 Then
-                PrevStr = PrevStr & Join(DTS.Rows.Cast(Of Object)().Select(Function(DtRow) DtRow("Act_Code")).Distinct().ToArray(), ",")
+                PrevStr = PrevStr & Join(DTS.Rows.Cast(Of DataRow)().Select(Function(DtRow) DtRow("Act_Code")).Distinct().ToArray(), ",")
             End If
             ' paraUseFor doubles as the Act_Type value, so "PU" and "SL" must match account type
             ' codes.
@@ -144,7 +144,7 @@ Public Class ClassSaveGSTReports
                 If Not PrevStr.EndsWith("_") Then
                     PrevStr = PrevStr & ","
                 End If
-                PrevStr = PrevStr & Join(DTS.Rows.Cast(Of Object)().Select(Function(DtRow) DtRow("Act_Code")).Distinct().ToArray(), ",")
+                PrevStr = PrevStr & Join(DTS.Rows.Cast(Of DataRow)().Select(Function(DtRow) DtRow("Act_Code")).Distinct().ToArray(), ",")
             End If
             StrArray(0) = PrevStr
         End If
@@ -156,7 +156,7 @@ Public Class ClassSaveGSTReports
                 If StrArray(1).StartsWith(FirstPrevStr) Then
                     Dim DTS As DataTable = DbLogicDb.ExecuteQuery("SELECT Act_Code FROM Accounts WHERE Act_GST_Type > 0 ")
                     If DTS.Rows.Count > 0 Then
-                        FirstPrevStr = FirstPrevStr & Join(DTS.Rows.Cast(Of Object)().Select(Function(DtRow) DtRow("Act_Code")).Distinct().ToArray(), ",")
+                        FirstPrevStr = FirstPrevStr & Join(DTS.Rows.Cast(Of DataRow)().Select(Function(DtRow) DtRow("Act_Code")).Distinct().ToArray(), ",")
                     End If
                     StrArray(1) = FirstPrevStr
                 End If
@@ -166,7 +166,7 @@ Public Class ClassSaveGSTReports
                 If StrArray(2).StartsWith(SecondPrevStr) Then
                     Dim DTS As DataTable = DbLogicDb.ExecuteQuery("SELECT Act_Code FROM Accounts WHERE Act_GST_Type > 0 ")
                     If DTS.Rows.Count > 0 Then
-                        SecondPrevStr = SecondPrevStr & Join(DTS.Rows.Cast(Of Object)().Select(Function(DtRow) DtRow("Act_Code")).Distinct().ToArray(), ",")
+                        SecondPrevStr = SecondPrevStr & Join(DTS.Rows.Cast(Of DataRow)().Select(Function(DtRow) DtRow("Act_Code")).Distinct().ToArray(), ",")
                     End If
                     StrArray(2) = SecondPrevStr
                 End If

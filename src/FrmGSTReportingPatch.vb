@@ -37,11 +37,9 @@ Public Class FrmGSTReportingPatch
             If VarDtRptCfg.Rows.Count > 0 Then
                 For Each VarRow As DataRow In VarDtRptCfg.Rows
                     Dim VarLstView As New ListViewItem
-                    With lstConfigurations
-                        ' The item Name carries Rpt_Code and is read back on save as the report
-                        ' code.
-                        VarLstView.Name = VarRow.Item("Rpt_Code")
-                    End With
+                    ' The item Name carries Rpt_Code and is read back on save as the report
+                    ' code.
+                    VarLstView.Name = VarRow.Item("Rpt_Code")
                     VarLstView.Text = VarRow.Item("Rpt_Name")
                     ' Every report starts checked, so saving without changes applies all of them.
                     VarLstView.Checked = True
