@@ -22,8 +22,8 @@ Public Class ClassSaveGSTReports
         Dim RptCategory As String = ""
         Try
             ''add data in Rpt_Cfg
-            DtRptConfig = GetMasterTableTable("Rpt_Cfg")
-            DtRptRequiredColumns = GetMasterTableTable("RptRequiredColumns")
+            DtRptConfig = GetMasterTable("Rpt_Cfg")
+            DtRptRequiredColumns = GetMasterTable("RptRequiredColumns")
             Dim DrRptConfigRows As DataRow() = DtRptConfig.Select(" Rpt_Code In ( " & paraSelectedRptCodes & ") ")
             DtTemp = DrRptConfigRows.CopyToDataTable
             If DtTemp IsNot Nothing AndAlso DtTemp.Rows.Count > 0 Then

@@ -8,7 +8,7 @@ Public Class FrmGSTReportingPatch
     Dim VarInProgress As Boolean = False
     Dim VarForLoad As Boolean = False
     Private WithEvents ClsSaveGSTReports As ClassSaveGSTReports
-    Private Sub frmGSTPatch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmGSTReportingPatch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             VarForLoad = True
             OpenConnections()
@@ -33,7 +33,7 @@ Public Class FrmGSTReportingPatch
     Private Sub GetReportsFromPatch()
         lstConfigurations.Items.Clear()
         If GetGSTPatchFile() = True Then
-            Dim VarDtRptCfg As DataTable = GetMasterTableTable("Rpt_Cfg")
+            Dim VarDtRptCfg As DataTable = GetMasterTable("Rpt_Cfg")
             If VarDtRptCfg.Rows.Count > 0 Then
                 For Each VarRow As DataRow In VarDtRptCfg.Rows
                     Dim VarLstView As New ListViewItem

@@ -6,7 +6,7 @@ Module ModMain
     ''' Returns Nothing when the loaded patch has no table of that name, so callers must check
     ''' before use.
     ''' </summary>
-    Public Function GetMasterTableTable(ByVal paraTableName As String) As DataTable
+    Public Function GetMasterTable(ByVal paraTableName As String) As DataTable
         If VarDsMainPatch.Tables.Contains(paraTableName) = True Then
             Return VarDsMainPatch.Tables(paraTableName)
         Else
@@ -42,9 +42,9 @@ Module ModMain
             VarDsGSTPatch.Tables.Add(VarDtRptCfg)
 
 
-            Dim VarDtRptColumns As DataTable = SharedMethods.DbLogicDb.ExecuteQuery("SELECT * FROM RptRequiredColumns WHERE Rpt_Code IN(" & paraRptCodesString & ")")
-            VarDtRptColumns.TableName = "RptRequiredColumns"
-            VarDsGSTPatch.Tables.Add(VarDtRptColumns)
+            Dim VarDtRptRequiredColumns As DataTable = SharedMethods.DbLogicDb.ExecuteQuery("SELECT * FROM RptRequiredColumns WHERE Rpt_Code IN(" & paraRptCodesString & ")")
+            VarDtRptRequiredColumns.TableName = "RptRequiredColumns"
+            VarDsGSTPatch.Tables.Add(VarDtRptRequiredColumns)
 
             ' The schema is written with the data so ReadXml restores the column types and table
             ' names.
